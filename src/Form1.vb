@@ -83,4 +83,9 @@ Public Class FanProfile
     Property id As String
     Property username As String
     Property url As String
+
+    Public Overrides Function Equals(ByVal obj As Object) As Boolean
+        Dim other As FanProfile = TryCast(obj, FanProfile)
+        Return other IsNot Nothing AndAlso other.username = username AndAlso other.id = id AndAlso other.url = url
+    End Function
 End Class

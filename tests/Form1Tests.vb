@@ -63,6 +63,16 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub StartPressedTwiceKeepsEachUserOnce()
+        Dim page As String = LikesPage()
+        PressStart(page)
+        PressStart(page)
+        Assert.Equal(2, Rows().Length)
+        Assert.Equal("2 Users Scraped", form.Controls("Label1").Text)
+        Assert.Equal(2, File.ReadAllLines(Path.Combine(folder, "users.csv")).Length)
+    End Sub
+
+    <Fact>
     Public Sub StartWithAnEmptyAddressFindsNoUser()
         PressStart("")
         Assert.Empty(Rows())
