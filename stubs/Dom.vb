@@ -67,9 +67,8 @@ Public Class Document
     Inherits Node
     Implements IDocument
 
-    Private ReadOnly page As New HtmlDocument()
-
     Public Sub New(html As String)
+        Dim page As New HtmlDocument()
         page.LoadHtml(html)
         DocumentElement = New Element(page.DocumentNode)
     End Sub
@@ -99,7 +98,7 @@ Public Class Document
     Public ReadOnly Property Window As IWindow Implements IDocument.Window
 
     Public Function GetElementsByTagName(id As String) As IElementCollection Implements IDocument.GetElementsByTagName
-        Return New ElementCollection(page.DocumentNode.Descendants(id))
+        Return DocumentElement.GetElementsByTagName(id)
     End Function
     Public Function CreateAttribute(name As String) As IAttribute Implements IDocument.CreateAttribute
         Return Nothing
