@@ -32,6 +32,8 @@ Public Class Form1
                 End Try
 
             Next
+            Application.DoEvents()
+            pagetext = WebBrowser1.DocumentText
 
         End If
 
@@ -60,7 +62,8 @@ Public Class Form1
                 Dim lstvitem As ListViewItem = ListView1.Items.Add(title)
                 lstvitem.SubItems.Add(tmpfan.id)
                 lstvitem.SubItems.Add(tmpfan.url)
-                Dim csvline As String = tmpfan.username + "," + tmpfan.id + "," + tmpfan.url
+                Dim csvname As String = If(tmpfan.username.Contains(",") Or tmpfan.username.Contains(""""), """" + tmpfan.username.Replace("""", """""") + """", tmpfan.username)
+                Dim csvline As String = csvname + "," + tmpfan.id + "," + tmpfan.url
                 out.AppendLine(csvline)
                 Label1.Text = fanslist.Count & " Users Scraped"
             End If

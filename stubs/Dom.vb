@@ -69,6 +69,7 @@ Public Class Document
 
     Public Sub New(html As String)
         Dim page As New HtmlDocument()
+        page.OptionOutputOriginalCase = True
         page.LoadHtml(html)
         DocumentElement = New Element(page.DocumentNode)
     End Sub

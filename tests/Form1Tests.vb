@@ -31,12 +31,12 @@ Public Class Form1Tests
         closer.Dispose()
     End Sub
 
-    Private Function LikesPage() As String
-        Dim page As String = Path.Combine(folder, "likes.html")
+    Private Function LikesPage(Optional name As String = "likes.html", Optional more As String = "") As String
+        Dim page As String = Path.Combine(folder, name)
         File.WriteAllText(page, "<html><body>" &
             "<div class=""fsl fwb fcb""><a href=""https://example.com/ann"" data-gt='{""eng_tid"":""101""}'>Ann Lee</a></div>" &
-            "<div class=""fsl fwb fcb""><a href=""https://example.com/bob"" data-gt='{""eng_tid"":""202""}'>Bob Ray</a></div>" &
-            "<a href=""#"">See More</A></body></html>")
+            "<div class=""fsl fwb fcb""><a href=""https://example.com/bob"" data-gt='{""eng_tid"":""202""}'>Bob Ray</a></div>" & more &
+            "<A href=""#"">See More</A></body></html>")
         Return New Uri(page).AbsoluteUri
     End Function
 
@@ -60,6 +60,19 @@ Public Class Form1Tests
         Assert.Equal(expected, Rows())
         Assert.Equal("2 Users Scraped", form.Controls("Label1").Text)
         Assert.Equal(expected, File.ReadAllLines(Path.Combine(folder, "users.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub StartScrapesTheUsersThatLoadAfterScrollingToSeeMore()
+        Dim loaded As String = LikesPage("loaded.html", "<div class=""fsl fwb fcb""><a href=""https://example.com/cy"" data-gt='{""eng_tid"":""303""}'>Cy Fox</a></div>")
+        ' the page's script loads one more user once Start has read the page and scrolls down to See More
+        Dim status As ToolStripItem = CType(form.Controls("StatusStrip1"), StatusStrip).Items(0)
+        AddHandler status.TextChanged, Sub()
+                                           If status.Text.StartsWith("Scrolling") Then CType(form.Controls("WebBrowser1"), WebBrowser).Navigate(loaded)
+                                       End Sub
+        PressStart(LikesPage())
+        Assert.Equal(3, Rows().Length)
+        Assert.Equal("3 Users Scraped", form.Controls("Label1").Text)
     End Sub
 
     <Fact>
