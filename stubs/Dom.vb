@@ -98,8 +98,8 @@ Public Class Document
     Public Property VisitedLinkColor As String Implements IDocument.VisitedLinkColor
     Public ReadOnly Property Window As IWindow Implements IDocument.Window
 
-    Public Function GetElementsByTagName(id As String) As IElementCollection Implements IDocument.GetElementsByTagName
-        Return DocumentElement.GetElementsByTagName(id)
+    Public Function GetElementsByTagName(tagName As String) As IElementCollection Implements IDocument.GetElementsByTagName
+        Return DocumentElement.GetElementsByTagName(tagName)
     End Function
     Public Function CreateAttribute(name As String) As IAttribute Implements IDocument.CreateAttribute
         Return Nothing
@@ -161,8 +161,8 @@ Public Class Element
     Public Property Disabled As Boolean Implements IElement.Disabled
     Public ReadOnly Property ContentStream As Stream Implements IElement.ContentStream
 
-    Public Function GetElementsByTagName(id As String) As IElementCollection Implements IElement.GetElementsByTagName
-        Return New ElementCollection(html.Descendants(id))
+    Public Function GetElementsByTagName(tagName As String) As IElementCollection Implements IElement.GetElementsByTagName
+        Return New ElementCollection(html.Descendants(tagName))
     End Function
     Public Overloads Function AppendChild(child As IElement) As IElement Implements IElement.AppendChild
         Return Nothing
